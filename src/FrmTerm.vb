@@ -31,7 +31,7 @@ Public Class FrmTerm
         Dim path As String = Application.ExecutablePath
         Dim Landschaft As Point
         ' In a Debug build, Anwendungspfad becomes the executable's directory, but only if that
-        ' directory ends in "\Debug\". Otherwise the fixed path above is kept.
+        ' directory is named Debug. Otherwise the fixed path above is kept.
         If path.Contains("Debug") Then
             ' Entwicklung
             Dim Pos As Integer = (path.Length) - 1
@@ -40,9 +40,9 @@ Public Class FrmTerm
             'wir Loopen das Array solange bis Pos = 1
             Do Until Index < 1
                 'wenn Pos(1) = \ dann ... 
-                If path.Substring(Index, 1) = "\" Then
-                    ' row keeps the trailing backslash, so the check below compares "\Debug\" with
-                    ' both separators.
+                If path.Substring(Index, 1) = IO.Path.DirectorySeparatorChar Then
+                    ' row keeps the trailing separator, so the check below compares "Debug" with
+                    ' the separators on both sides.
                     row = path.Substring(0, (Index + 1))
                     Exit Do
                 Else
@@ -50,7 +50,7 @@ Public Class FrmTerm
                     Index = Index - 1
                 End If
             Loop
-            If row.Substring(row.Length - 7, 7) = "\Debug\" Then
+            If row.Substring(row.Length - 7, 7) = IO.Path.DirectorySeparatorChar & "Debug" & IO.Path.DirectorySeparatorChar Then
                 Anwendungspfad = row
                 Entwicklung = True
             End If
@@ -222,7 +222,7 @@ Public Class FrmTerm
         Aktindex = Tag(0)
         CurDatum = (Tag(1).Substring(0, 6))
 
-        Frmneu.Show()
+        AppointmentForm.Show()
         ProgressBar1.Visible = False
 
     End Sub
@@ -253,7 +253,7 @@ Public Class FrmTerm
         For Each lbl As Label In pnl.Controls.OfType(Of Label)()
             CurDatum = (lbl.Text.Substring(0, 6))
         Next
-        Frmneu.Show()
+        AppointmentForm.Show()
     End Sub
     Private Sub PanelMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         RTBQuickinfo.Visible = False
@@ -518,7 +518,43 @@ Public Class FrmTerm
         Next
 
         Freizeit()
+        TermineEinlesen()
 
+    End Sub
+
+    Private Sub Freizeit()
+        ' Feiertage und besondere Tage in den angezeigten Zellen markieren
+        Ostern()
+        Ostermonat = CInt(OstSonnt.Substring(OstSonnt.Length - 1))
+        Ostertag = CInt(OstSonnt.Substring(0, OstSonnt.Length - 1))
+        Dim Osterdatum As Date = DateSerial(CInt(aktJahr), Ostermonat, Ostertag)
+        Neujahr = "01.01."
+        Valentinstag = "14.02."
+        Palmsonntag = Osterdatum.AddDays(-7).ToString("dd.MM.")
+        Ostersonntag = Osterdatum.ToString("dd.MM.")
+        ersterMai = "01.05."
+        Himmelfahrt = Osterdatum.AddDays(39).ToString("dd.MM.")
+        Pfingsten = Osterdatum.AddDays(49).ToString("dd.MM.")
+        Fronleichnam = Osterdatum.AddDays(60).ToString("dd.MM.")
+        Einheitstag = "03.10."
+        Reformationstag = "31.10."
+        Allerheiligen = "01.11."
+        Weihnacht = "25.12."
+        Dim Sondertage() As String = {Neujahr, Valentinstag, Palmsonntag, Ostersonntag, ersterMai, Himmelfahrt, Pfingsten, Fronleichnam, Einheitstag, Reformationstag, Allerheiligen, Weihnacht}
+        Dim Sondernamen() As String = {"Neujahr", "Valentinstag", "Palmsonntag", "Ostersonntag", "1. Mai", "Himmelfahrt", "Pfingsten", "Fronleichnam", "Einheitstag", "Reformationstag", "Allerheiligen", "Weihnacht"}
+        For i As Integer = 0 To 41
+            For t As Integer = 0 To Sondertage.Length - 1
+                If PAN(i).Name.StartsWith(Sondertage(t)) Then
+                    LBL(i).Text = PAN(i).Name & " " & Sondernamen(t)
+                    ' Valentinstag wird nur genannt, alle anderen bekommen das Aussehen des Wochenendes.
+                    If Sondernamen(t) <> "Valentinstag" Then
+                        PAN(i).BackColor = Color.Wheat
+                        LBL(i).BackColor = Color.SaddleBrown
+                        LBL(i).ForeColor = Color.White
+                    End If
+                End If
+            Next
+        Next
     End Sub
 
     Private Sub TermineEinlesen()
