@@ -1,0 +1,63 @@
+Imports System.Diagnostics
+Imports System.IO
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' What the tests share: fresh data files in the runner's Daten folder, the sqlite3 shell to read
+''' and write them, and the program's forms as My.Forms holds them.
+''' </summary>
+Friend Module Umgebung
+    Friend ReadOnly Ordner As String = AppDomain.CurrentDomain.BaseDirectory
+    Friend ReadOnly Nutzdatei As String = Path.Combine(Ordner, "Daten", "adrnutz.mdb")
+    Friend ReadOnly Adressdatei As String = Path.Combine(Ordner, "Daten", "adrlist.mdb")
+
+    ''' <summary>Runs SQL on a data file and returns the rows, one a line, fields joined by "|".</summary>
+    Friend Function Sql(ByVal Datei As String, ByVal Befehl As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo("sqlite3", """" & Datei & """") With {
+            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8})
+        Dim Bytes As Byte() = Text.Encoding.UTF8.GetBytes(Befehl)
+        p.StandardInput.BaseStream.Write(Bytes, 0, Bytes.Length)
+        p.StandardInput.Close()
+        Dim Ausgabe As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return Ausgabe.TrimEnd()
+    End Function
+
+    ''' <summary>Both data files as a first start has them, the program's forms closed.</summary>
+    Friend Sub DatenNeu()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+        For Each Datei As String In {Nutzdatei, Adressdatei}
+            File.Delete(Datei)
+            Sql(Datei, File.ReadAllText(Path.ChangeExtension(Datei, ".sql")))
+        Next
+    End Sub
+
+    Friend Sub Eintrag(ByVal name As String, ByVal geb As String, ByVal intervall As String, Optional ByVal endtag As String = "", Optional ByVal uhrzeit As String = "", Optional ByVal farbcode As String = "", Optional ByVal zusatz As String = "", Optional ByVal listenindex As Integer = 1)
+        Sql(Adressdatei, String.Format("insert into Daten (name, geb, intervall, endtag, uhrzeit, farbcode, zusatz, listenindex) values ('{0}', '{1}', '{2}', '{3}', '{4}', '{5}', '{6}', {7});", name, geb, intervall, endtag, uhrzeit, farbcode, zusatz, listenindex))
+    End Sub
+
+    ''' <summary>The month window as the program starts it, its countdown stopped.</summary>
+    Friend Function Monatsfenster() As FrmTerm
+        Dim f As FrmTerm = Global.geb.My.MyProject.Forms.FrmTerm
+        f.Show()
+        f.Timer1.Stop()
+        Return f
+    End Function
+
+    Friend Sub Zeige(ByVal f As FrmTerm, ByVal Monat As Integer, ByVal Jahr As Integer)
+        f.UPDJahr.Value = Jahr
+        f.CBMonat.SelectedIndex = Monat - 1
+    End Sub
+
+    ''' <summary>Each entry button of the window as "cell: text".</summary>
+    Friend Function Knoepfe(ByVal f As FrmTerm) As List(Of String)
+        Return (From p In f.Controls.OfType(Of Panel)() From b In p.Controls.OfType(Of Button)() Select p.Name & ": " & b.Text).ToList()
+    End Function
+
+    Friend Function Datumslabel(ByVal f As FrmTerm, ByVal Zelle As String) As Label
+        Return f.Controls(Zelle).Controls.OfType(Of Label)().First()
+    End Function
+End Module
