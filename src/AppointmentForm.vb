@@ -98,7 +98,7 @@ Public Class AppointmentForm
                     tbZusatz.Text = reader("zusatz").ToString()
                     tbUhrzeit.Text = reader("uhrzeit").ToString()
                     TBTelefon.Text = reader("tel1").ToString()
-                    aktListenindex = reader("listenindex").ToString()
+                    CurListenindex = reader("listenindex").ToString()
 
                     ' An empty endtag falls back to the start day.
                     If reader("endtag").ToString() <> "" Then
@@ -171,9 +171,9 @@ Public Class AppointmentForm
             Exit Sub
         End If
         Cursor = Cursors.WaitCursor
-        ' The spinner value is only taken when endTag already holds a whole number above the start
-        ' day; an end day not after the start day is cleared, and a non-numeric endTag is written
-        ' unchanged.
+        ' The spinner gives the end day: one after the start day is stored as two digits, any
+        ' other is cleared.
+        endTag = UPDBis.Value
         If IsInteger(endTag) = True Then
             If CInt(endTag) > CInt(CurDatum.Substring(0, 2)) Then
                 endTag = Format(UPDBis.Value, "00")
@@ -529,7 +529,7 @@ Public Class AppointmentForm
         End If
         ' und nun in datenprüfen update in Konstanten
         If mitKonstantenupdate = True Then
-            con.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Anwendungspfad & "Daten\" & DatenDB
+            con.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & DatenDB
             cmd.Connection = con
             con.Open()
             Try

@@ -687,7 +687,7 @@ Public Class FrmTerm
                 Try
                     Dim neuButton As New Button
                     With neuButton
-                        .Name = reader("name").ToString()
+                        .Name = reader("index").ToString()
                         .Text = reader("name").ToString()
                         ' If a time is present it replaces the year text, so a button never shows
                         ' both.

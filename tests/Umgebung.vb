@@ -61,3 +61,55 @@ Friend Module Umgebung
         Return f.Controls(Zelle).Controls.OfType(Of Label)().First()
     End Function
 End Module
+
+''' <summary>What a user does with the mouse and with message boxes.</summary>
+Friend Module Bedienung
+    ''' <summary>Raises an event of a control as the user's action would, e.g. "OnMouseClick".</summary>
+    Friend Sub Ereignis(ByVal Ziel As Control, ByVal Methode As String, ByVal Argumente As EventArgs)
+        Ziel.GetType().GetMethod(Methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {Argumente.GetType()}, Nothing).Invoke(Ziel, {Argumente})
+    End Sub
+
+    Friend Sub KlickeZelle(ByVal f As FrmTerm, ByVal Zelle As String)
+        Ereignis(f.Controls(Zelle), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 60, 0))
+    End Sub
+
+    Friend Function Knopf(ByVal f As FrmTerm, ByVal Zelle As String) As Button
+        Return f.Controls(Zelle).Controls.OfType(Of Button)().Single()
+    End Function
+
+    ''' <summary>Clicks a row of one of the form's grids.</summary>
+    Friend Sub KlickeZeile(ByVal Tabelle As DataGridView, ByVal Zeile As Integer)
+        Tabelle.CurrentCell = Tabelle.Rows(Zeile).Cells(0)
+        Ereignis(Tabelle, "OnCellClick", New DataGridViewCellEventArgs(0, Zeile))
+    End Sub
+
+    Friend Function Terminfenster() As AppointmentForm
+        Return Global.geb.My.MyProject.Forms.AppointmentForm
+    End Function
+
+    ''' <summary>Lets the program run until the appointment form has closed itself.</summary>
+    Friend Sub WarteAufSchliessen()
+        Dim Ende As Date = Date.Now.AddSeconds(5)
+        While Application.OpenForms.OfType(Of AppointmentForm)().Any() AndAlso Date.Now < Ende
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>Runs Aktion, answers the message box that it shows with Knopf and returns its text.</summary>
+    Friend Function Antwort(ByVal Knopf As DialogResult, ByVal Aktion As Action) As String
+        Dim Meldung As String = Nothing
+        Dim Uhr As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler Uhr.Tick, Sub()
+                                 For Each Box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(b) b.GetType().Name = "MessageBoxForm").ToList()
+                                     Uhr.Stop()
+                                     Meldung = CStr(Box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box))
+                                     Box.Controls.OfType(Of Button)().First(Function(b) b.Text = Knopf.ToString()).PerformClick()
+                                 Next
+                             End Sub
+        Uhr.Start()
+        Aktion()
+        Uhr.Dispose()
+        Return Meldung
+    End Function
+End Module
