@@ -63,6 +63,9 @@ Public Class FrmTerm
         If gebJed = 0 And autoDatum = Date.Now.ToString("dd.MM.yyyy") Then
             End
         End If
+        ' Der Tag der Anzeige wird gespeichert, damit "einmal täglich" ihn beim nächsten Start kennt.
+        autoDatum = Date.Now.ToString("dd.MM.yyyy")
+        DatumSpeichern()
 
         Monate_bestimmen()
 
