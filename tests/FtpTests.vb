@@ -36,7 +36,7 @@ Public Class FtpTests
                 Threading.Thread.Sleep(100)
             End Try
         Loop
-        Sql(Nutzdatei, String.Format("update benutzer set dbteilen = '1', dbserver = '127.0.0.1:{0}', dbbenutzer = 'geb', dbserverkw = 'geheim', dbordner = 'partner';", Port))
+        Sql(Nutzdatei, "update benutzer set dbteilen = '1', dbserver = @w0, dbbenutzer = 'geb', dbserverkw = 'geheim', dbordner = 'partner';", "127.0.0.1:" & Port)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

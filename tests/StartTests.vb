@@ -8,8 +8,8 @@ Public Class StartTests
         DatenNeu()
     End Sub
 
-    Private Shared Sub Werte(ByVal Belegung As String)
-        Sql(Nutzdatei, "update gebwerte set " & Belegung & ";")
+    Private Shared Sub Werte(ByVal Belegung As String, ByVal ParamArray Werte() As Object)
+        Sql(Nutzdatei, "update gebwerte set " & Belegung & ";", Werte)
     End Sub
 
     Private Shared Function Gebwerte() As String
@@ -43,7 +43,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub Bei_jedem_Start_zeigt_auch_am_selben_Tag()
-        Werte("gebjed = '1', timer = '100', autodatum = '" & Heute & "'")
+        Werte("gebjed = '1', timer = '100', autodatum = @w0", Heute)
         Assert.True(LaeuftNoch(10))
     End Sub
 

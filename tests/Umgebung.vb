@@ -1,5 +1,5 @@
-Imports System.Diagnostics
 Imports System.IO
+Imports Mono.Data.Sqlite
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -12,16 +12,22 @@ Friend Module Umgebung
     Friend ReadOnly Nutzdatei As String = Path.Combine(Ordner, "Daten", "adrnutz.mdb")
     Friend ReadOnly Adressdatei As String = Path.Combine(Ordner, "Daten", "adrlist.mdb")
 
-    ''' <summary>Runs SQL on a data file and returns the rows, one a line, fields joined by "|".</summary>
-    Friend Function Sql(ByVal Datei As String, ByVal Befehl As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("sqlite3", """" & Datei & """") With {
-            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8})
-        Dim Bytes As Byte() = Text.Encoding.UTF8.GetBytes(Befehl)
-        p.StandardInput.BaseStream.Write(Bytes, 0, Bytes.Length)
-        p.StandardInput.Close()
-        Dim Ausgabe As String = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return Ausgabe.TrimEnd()
+    ''' <summary>Runs SQL with the values @w0, @w1 ... on a data file and returns the rows, one a line, fields joined by "|".</summary>
+    Friend Function Sql(ByVal Datei As String, ByVal Befehl As String, ByVal ParamArray Werte() As Object) As String
+        Using Verbindung As New SqliteConnection("Data Source=" & Datei), Kommando As SqliteCommand = Verbindung.CreateCommand()
+            Verbindung.Open()
+            Kommando.CommandText = Befehl
+            For i As Integer = 0 To Werte.Length - 1
+                Kommando.Parameters.AddWithValue("@w" & i, Werte(i))
+            Next
+            Dim Zeilen As New List(Of String)
+            Using Leser As SqliteDataReader = Kommando.ExecuteReader()
+                While Leser.Read()
+                    Zeilen.Add(String.Join("|", Enumerable.Range(0, Leser.FieldCount).Select(Function(k) Leser(k).ToString())))
+                End While
+            End Using
+            Return String.Join(vbLf, Zeilen)
+        End Using
     End Function
 
     ''' <summary>Both data files as a first start has them, the program's forms closed.</summary>
@@ -36,7 +42,7 @@ Friend Module Umgebung
     End Sub
 
     Friend Sub Eintrag(ByVal name As String, ByVal geb As String, ByVal intervall As String, Optional ByVal endtag As String = "", Optional ByVal uhrzeit As String = "", Optional ByVal farbcode As String = "", Optional ByVal zusatz As String = "", Optional ByVal listenindex As Integer = 1)
-        Sql(Adressdatei, String.Format("insert into Daten (name, geb, intervall, endtag, uhrzeit, farbcode, zusatz, listenindex) values ('{0}', '{1}', '{2}', '{3}', '{4}', '{5}', '{6}', {7});", name, geb, intervall, endtag, uhrzeit, farbcode, zusatz, listenindex))
+        Sql(Adressdatei, "insert into Daten (name, geb, intervall, endtag, uhrzeit, farbcode, zusatz, listenindex) values (@w0, @w1, @w2, @w3, @w4, @w5, @w6, @w7);", name, geb, intervall, endtag, uhrzeit, farbcode, zusatz, listenindex)
     End Sub
 
     ''' <summary>The month window as the program starts it, its countdown stopped.</summary>
