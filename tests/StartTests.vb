@@ -16,9 +16,14 @@ Public Class StartTests
         Return Sql(Nutzdatei, "select autotermin, autodatum, gebjed, timer, klmonitor from gebwerte;")
     End Function
 
-    ''' <summary>Startet geb.exe wie ein Benutzer; True, wenn es nach Sekunden noch läuft (also den Monat zeigt).</summary>
+    ''' <summary>Startet geb.exe wie ein Benutzer, in der Umgebung des Testlaufs.</summary>
+    Private Shared Function Programm() As Process
+        Return Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Ordner, "geb.exe") & """") With {.UseShellExecute = False})
+    End Function
+
+    ''' <summary>True, wenn geb nach Sekunden noch läuft, also den Monat zeigt.</summary>
     Private Shared Function LaeuftNoch(ByVal Sekunden As Integer) As Boolean
-        Using geb As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Ordner, "geb.exe") & """") With {.UseShellExecute = False})
+        Using geb As Process = Programm()
             If geb.WaitForExit(Sekunden * 1000) Then Return False
             geb.Kill()
             geb.WaitForExit()
@@ -50,7 +55,7 @@ Public Class StartTests
     <Fact>
     Public Sub Die_Anzeigedauer_laeuft_ab_und_beendet_das_Programm()
         Werte("timer = '2'")
-        Using geb As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Ordner, "geb.exe") & """") With {.UseShellExecute = False})
+        Using geb As Process = Programm()
             Assert.True(geb.WaitForExit(30000))
         End Using
         ' Gezeigt wurde der Monat: der Tag der Anzeige ist gespeichert.
