@@ -527,9 +527,9 @@ Public Class FrmTerm
 
     Private Sub Freizeit()
         ' Feiertage und besondere Tage in den angezeigten Zellen markieren
-        Ostern()
-        Ostermonat = CInt(OstSonnt.Substring(OstSonnt.Length - 1))
-        Ostertag = CInt(OstSonnt.Substring(0, OstSonnt.Length - 1))
+        Dim Ostertermin As String = Ostern()
+        Ostermonat = CInt(Ostertermin.Substring(Ostertermin.Length - 1))
+        Ostertag = CInt(Ostertermin.Substring(0, Ostertermin.Length - 1))
         Dim Osterdatum As Date = DateSerial(CInt(aktJahr), Ostermonat, Ostertag)
         Neujahr = "01.01."
         Valentinstag = "14.02."

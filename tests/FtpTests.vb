@@ -11,12 +11,12 @@ Public Class FtpTests
     Implements IDisposable
 
     Private ReadOnly Server As Process
+    Private ReadOnly Wurzel As String = Path.Combine(Path.GetTempPath(), "geb-ftp-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Partnerdatei As String
     Private ReadOnly Port As Integer
 
     Public Sub New()
         DatenNeu()
-        Dim Wurzel As String = Path.Combine(Path.GetTempPath(), "geb-ftp-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(Wurzel, "partner"))
         Partnerdatei = Path.Combine(Wurzel, "partner", "adrlist.mdb")
         Dim Frei As New TcpListener(IPAddress.Loopback, 0)
@@ -42,7 +42,7 @@ Public Class FtpTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Server.Kill()
         Server.WaitForExit()
-        Entwicklung = True
+        Directory.Delete(Wurzel, True)
     End Sub
 
     ''' <summary>Nutzerladen, wie es außerhalb der Entwicklung läuft.</summary>

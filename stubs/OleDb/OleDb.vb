@@ -79,7 +79,7 @@ Namespace System.Data.OleDb
             End While
             Dim Kommando As New SqliteCommand(sql.ToString(), Connection.Verbindung)
             For k As Integer = 1 To n
-                Kommando.Parameters.AddWithValue("@p" & k, If(k <= Parameters.Werte.Count, Parameters.Werte(k - 1), DBNull.Value))
+                Kommando.Parameters.AddWithValue("@p" & k, Parameters.Werte(k - 1))
             Next
             Return Kommando
         End Function
