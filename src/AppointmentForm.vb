@@ -95,6 +95,8 @@ Public Class AppointmentForm
             Try
                 Do While reader.Read
                     tbTitel.Text = reader("name").ToString()
+                    Merkname = reader("name").ToString()
+                    merkDatum = reader("geb").ToString()
                     tbZusatz.Text = reader("zusatz").ToString()
                     tbUhrzeit.Text = reader("uhrzeit").ToString()
                     TBTelefon.Text = reader("tel1").ToString()
