@@ -4,7 +4,7 @@ Imports Mono.Data.Sqlite
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' What the tests share: fresh data files in the runner's Daten folder, the sqlite3 shell to read
+''' What the tests share: fresh data files in the runner's Daten folder, SQLite to read
 ''' and write them, and the program's forms as My.Forms holds them.
 ''' </summary>
 Friend Module Umgebung
