@@ -522,7 +522,7 @@ Public Class AppointmentForm
         BTNFarbspeich.Enabled = False
         ' wenn die Farbe verändert wurde und der Datensatz mit Konstanten arbeitet!
         If RBjährlich.Checked Or RBmonatlich.Checked Or RBvierteljährlich.Checked Or optGeburtstag.Checked Then
-            If TBFarbkennung.Text <> Merkfarbe Then
+            If DGVFarben.Rows(DGVFarben.CurrentRow.Index).Cells(1).Style.BackColor.Name <> Merkfarbe Then
                 DialogResult = MessageBox.Show("Alle gleichartigen Einträge von '" & TBFarbkennung.Text & "' auf die Farbe '" & DGVFarben.Rows(DGVFarben.CurrentRow.Index).Cells(1).Style.BackColor.Name & "'  ändern?", "Farbkennung", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If DialogResult = DialogResult.Yes Then
                     mitKonstantenupdate = True
@@ -535,9 +535,9 @@ Public Class AppointmentForm
             cmd.Connection = con
             con.Open()
             Try
-                ' Merkintervall stays "Geb" when the ab50 box is ticked, so only rows with
-                ' intervall 'Geb' are recoloured then.
-                cmd.CommandText = "update Daten set farbcode = '" & DGVFarben.Rows(DGVFarben.CurrentRow.Index).Cells(1).Style.BackColor.Name & "'where intervall = '" & Merkintervall & "'"
+                ' Merkintervall stays "Geb" when the ab50 box is ticked; the rows then have the
+                ' intervall 'ab50' that saving gives them.
+                cmd.CommandText = "update Daten set farbcode = '" & DGVFarben.Rows(DGVFarben.CurrentRow.Index).Cells(1).Style.BackColor.Name & "'where intervall = '" & If(optGeburtstag.Checked And CHKab50.Checked, "ab50", Merkintervall) & "'"
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
                 MessageBox.Show(ex.Message & vbNewLine & "Kennfarbe konnte nicht auf gleichartige Einträge übertragen werden!")

@@ -723,8 +723,10 @@ Public Class FrmTerm
                     End With
                     PAN(p).Controls.Add(neuButton)
                     btnOffset = 1
-                    ' More than five controls means the label plus more than four buttons.
-                    If PAN(p).Controls.Count > 5 Then
+                    ' More than five controls means the label plus more than four buttons; a button
+                    ' that starts below the cell's edge, as the fourth does in the small layout, also
+                    ' needs the scroll bar.
+                    If PAN(p).Controls.Count > 5 Or neuButton.Top >= PAN(p).ClientSize.Height Then
                         PAN(p).AutoScroll = True
                     End If
                 Catch ex As Exception

@@ -164,7 +164,7 @@ Module Module1
                 Else
                     nutzDBteilen = "0"
                 End If
-                If Not reader("dbname") Is Nothing Then
+                If reader("dbname").ToString <> "" Then
                     nutzDBName = reader("dbname").ToString & ".mdb"
                 Else
                     nutzDBName = "adrlist.mdb"
@@ -208,7 +208,7 @@ Module Module1
         reader = cmd.ExecuteReader()
         Try
             While reader.Read()
-                If Not reader("autotermin") Is Nothing Then
+                If Not IsDBNull(reader("autotermin")) Then
                     autoTermin = CInt(reader("autotermin").ToString)
                 Else
                     autoTermin = 0
@@ -218,12 +218,12 @@ Module Module1
                 Else
                     autoDatum = "0"
                 End If
-                If Not reader("gebjed") Is Nothing Then
+                If Not IsDBNull(reader("gebjed")) Then
                     gebJed = CInt(reader("gebjed").ToString)
                 Else
                     gebJed = 0
                 End If
-                If Not reader("timer") Is Nothing Then
+                If Not IsDBNull(reader("timer")) Then
                     Timer = CInt(reader("timer").ToString)
                 Else
                     Timer = 0
@@ -282,9 +282,10 @@ Module Module1
                     FtpResp = FtpReq.GetResponse
 
                     Datum = FtpResp.LastModified
+                    FtpResp.Close()
                 Catch ex As Exception
                     MessageBox.Show(ex.Message & Environment.NewLine & "Partnerdatenbank (" & FTPPfad & ") auf dem Server fehlt!")
-                    FtpReq.Abort()
+                    If Not FtpReq Is Nothing Then FtpReq.Abort()
                     GoTo DatenbankPruefen
                 End Try
 

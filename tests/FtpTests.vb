@@ -79,6 +79,19 @@ Public Class FtpTests
         Dim Meldung As String = Antwort(DialogResult.OK, AddressOf Laden)
         Assert.EndsWith(String.Format("Partnerdatenbank (ftp://127.0.0.1:{0}/partner/adrlist.mdb) auf dem Server fehlt!", Port), Meldung)
         Assert.Equal(Ordner & "Daten\adrlist.mdb", DatenDB)
+        ' Ohne Server kommt schon beim ersten Start keine Anfrage zustande.
+        Sql(Nutzdatei, "update benutzer set dbserver = '';")
+        FtpReq = Nothing
+        Assert.EndsWith("Partnerdatenbank (ftp:///partner/adrlist.mdb) auf dem Server fehlt!", Antwort(DialogResult.OK, AddressOf Laden))
+        Assert.Equal(Ordner & "Daten\adrlist.mdb", DatenDB)
+    End Sub
+
+    <Fact>
+    Public Sub Ohne_Datenbanknamen_wird_adrlist_geteilt()
+        Sql(Nutzdatei, "update benutzer set dbname = '';")
+        PartnerdateiMitEintrag(TimeSpan.FromMinutes(30))
+        Assert.Null(Antwort(DialogResult.OK, AddressOf Laden))
+        Assert.Equal("Partner", Sql(Adressdatei, "select name from Daten;"))
     End Sub
 
     <Fact>

@@ -82,11 +82,26 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub Ein_leerer_Zahlenwert_gilt_als_0_und_die_uebrigen_Werte_gelten()
+        Werte("gebjed = NULL, timer = '42'")
+        Dim f As FrmTerm = Nothing
+        Assert.Null(Antwort(DialogResult.OK, Sub() f = Monatsfenster()))
+        Assert.Equal(4200, f.ProgressBar1.Maximum)
+        Assert.Equal("1|" & Heute & "|0|42|0", Gebwerte())
+    End Sub
+
+    <Fact>
     Public Sub Kleiner_Monitor_gibt_das_kleine_Fenster()
+        For Each Name As String In {"A", "B", "C", "D"}
+            Eintrag(Name, "11.03.2027", "jährlich")
+        Next
         Werte("klmonitor = '1'")
         Dim f As FrmTerm = Monatsfenster()
         Assert.Equal(New Size(1200, 700), f.Size)
         Assert.Equal(New Size(150, 100), f.Controls.OfType(Of Panel)().First().Size)
+        ' Der vierte Eintrag eines Tages liegt unter dem Rand der kleinen Zelle: sie rollt.
+        Zeige(f, 3, 2027)
+        Assert.True(DirectCast(f.Controls("11.03.2027"), Panel).AutoScroll)
         DatenNeu()
         f = Monatsfenster()
         Assert.Equal(New Size(1605, 1050), f.Size)
