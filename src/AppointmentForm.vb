@@ -16,7 +16,7 @@ Public Class AppointmentForm
     Dim Merkintervall As String
     Dim Merkfarbe As String
 
-    Private Sub Frmneu_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub AppointmentForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LBLVon.Text = CurDatum.Substring(0, 2)
         con.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & Anwendungspfad &
                     "Daten\adrnutz.mdb"
@@ -167,7 +167,7 @@ Public Class AppointmentForm
         End If
     End Sub
 
-    Private Sub Cmdok_Click(sender As Object, e As EventArgs) Handles SaveButton.Click
+    Private Sub SaveButton_Click(sender As Object, e As EventArgs) Handles SaveButton.Click
         If tbTitel.Text.Contains(",") Or tbTitel.Text.Contains(":") Or tbTitel.Text.Contains("*") Then
             MessageBox.Show("Unerlaubte Zeichen im Titel (',' ':' '*')", "Fehler", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -443,7 +443,7 @@ Public Class AppointmentForm
         End If
     End Sub
 
-    Private Sub DGVListen_CellClick(sender As Object, ö As DataGridViewCellEventArgs) Handles DGVListen.CellClick
+    Private Sub DGVListen_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVListen.CellClick
         ' The hidden column 1 holds the listenindex that is saved with the entry.
         CurListenindex = DGVListen(1, DGVListen.CurrentRow.Index).Value.ToString
         ToolTip1.SetToolTip(SaveButton, "in Liste '" & DGVListen(0, DGVListen.CurrentRow.Index).Value.ToString & "' speichern")
