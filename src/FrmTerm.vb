@@ -41,17 +41,17 @@ Public Class FrmTerm
             Do Until Index < 1
                 'wenn Pos(1) = \ dann ... 
                 If path.Substring(Index, 1) = IO.Path.DirectorySeparatorChar Then
-                    ' row keeps the trailing separator, so the check below compares "Debug" with
-                    ' the separators on both sides.
-                    row = path.Substring(0, (Index + 1))
+                    ' Programmordner keeps the trailing separator, so the check below compares
+                    ' "Debug" with the separators on both sides.
+                    Programmordner = path.Substring(0, (Index + 1))
                     Exit Do
                 Else
                     'ansonsten geht es weiter nach links.
                     Index = Index - 1
                 End If
             Loop
-            If row.Substring(row.Length - 7, 7) = IO.Path.DirectorySeparatorChar & "Debug" & IO.Path.DirectorySeparatorChar Then
-                Anwendungspfad = row
+            If Programmordner.Substring(Programmordner.Length - 7, 7) = IO.Path.DirectorySeparatorChar & "Debug" & IO.Path.DirectorySeparatorChar Then
+                Anwendungspfad = Programmordner
                 Entwicklung = True
             End If
         End If
@@ -298,7 +298,7 @@ Public Class FrmTerm
 
         Dim ersterMonatstag As Integer
         Dim datstring, vrmntstrng, nchstmntstrng As String
-        Dim prwtctag As DateTime
+        Dim Monatsende As DateTime
         Dim taganz As String
         Dim monatanz As String
         Dim ersterMonatstagOhneNull As Integer
@@ -330,54 +330,54 @@ Public Class FrmTerm
 
         If CBMonat.SelectedIndex = 0 Then
             DateValue = datstring
-            prwtctag = DaysInMonth(DateValue)
+            Monatsende = DaysInMonth(DateValue)
             ' The day is taken from the first two characters of the date's text, which requires a
             ' day-first date format.
-            ltztDay = CStr(prwtctag).Substring(0, 2)          ' letzter kalendertag des gewählten Monats
+            ltztDay = CStr(Monatsende).Substring(0, 2)          ' letzter kalendertag des gewählten Monats
             ' The year stays unchanged because December always has 31 days and only the day count
             ' is used.
             vrmntstrng = datstring.Replace(datstring.Substring(3, 2), "12")
             DateValue = vrmntstrng
-            prwtctag = DaysInMonth(DateValue)
-            ltztdayvorher = CStr(prwtctag).Substring(0, 2)    ' letzter kalendertag des Vormonats
+            Monatsende = DaysInMonth(DateValue)
+            ltztdayvorher = CStr(Monatsende).Substring(0, 2)    ' letzter kalendertag des Vormonats
 
             nchstmntstrng = datstring.Replace(datstring.Substring(3, 2), "02")
             DateValue = nchstmntstrng
-            prwtctag = DaysInMonth(DateValue)
-            ltztdaynachher = CStr(prwtctag).Substring(0, 2)    ' letzter kalendertag des Folgemonats
+            Monatsende = DaysInMonth(DateValue)
+            ltztdaynachher = CStr(Monatsende).Substring(0, 2)    ' letzter kalendertag des Folgemonats
         End If
 
         If CBMonat.SelectedIndex > 0 And CBMonat.SelectedIndex < 11 Then
             DateValue = datstring
-            prwtctag = DaysInMonth(DateValue)
-            ltztDay = CStr(prwtctag).Substring(0, 2)          ' letzter kalendertag des gewählten Monats
+            Monatsende = DaysInMonth(DateValue)
+            ltztDay = CStr(Monatsende).Substring(0, 2)          ' letzter kalendertag des gewählten Monats
             ' The month is written without a leading zero here, e.g. "01.3.2024" when April is
             ' shown.
             vrmntstrng = datstring.Substring(0, 3) & (CInt(datstring.Substring(3, 2)) - 1) & datstring.Substring(5)
             DateValue = vrmntstrng
-            prwtctag = DaysInMonth(DateValue)
-            ltztdayvorher = CStr(prwtctag).Substring(0, 2)    ' letzter kalendertag des Vormonats
+            Monatsende = DaysInMonth(DateValue)
+            ltztdayvorher = CStr(Monatsende).Substring(0, 2)    ' letzter kalendertag des Vormonats
 
             nchstmntstrng = datstring.Substring(0, 3) & (CInt(datstring.Substring(3, 2)) + 1) & datstring.Substring(5)
             DateValue = nchstmntstrng
-            prwtctag = DaysInMonth(DateValue)
-            ltztdaynachher = CStr(prwtctag).Substring(0, 2)    ' letzter kalendertag des Folgemonats
+            Monatsende = DaysInMonth(DateValue)
+            ltztdaynachher = CStr(Monatsende).Substring(0, 2)    ' letzter kalendertag des Folgemonats
         End If
 
         If CBMonat.SelectedIndex = 11 Then
             DateValue = datstring
-            prwtctag = DaysInMonth(DateValue)
-            ltztDay = CStr(prwtctag).Substring(0, 2)          ' letzter kalendertag des gewählten Monats
+            Monatsende = DaysInMonth(DateValue)
+            ltztDay = CStr(Monatsende).Substring(0, 2)          ' letzter kalendertag des gewählten Monats
             vrmntstrng = datstring.Replace(datstring.Substring(3, 2), "11")
             DateValue = vrmntstrng
-            prwtctag = DaysInMonth(DateValue)
-            ltztdayvorher = CStr(prwtctag).Substring(0, 2)    ' letzter kalendertag des Vormonats
+            Monatsende = DaysInMonth(DateValue)
+            ltztdayvorher = CStr(Monatsende).Substring(0, 2)    ' letzter kalendertag des Vormonats
 
             ' January always has 31 days, so the next year is not needed here.
             nchstmntstrng = datstring.Replace(datstring.Substring(3, 2), "1")
             DateValue = nchstmntstrng
-            prwtctag = DaysInMonth(DateValue)
-            ltztdaynachher = CStr(prwtctag).Substring(0, 2)    ' letzter kalendertag des Folgemonats
+            Monatsende = DaysInMonth(DateValue)
+            ltztdaynachher = CStr(Monatsende).Substring(0, 2)    ' letzter kalendertag des Folgemonats
         End If
 
         ' Wochentagbestimmung

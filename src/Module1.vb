@@ -38,7 +38,7 @@ Module Module1
     Public Panelname As String
     'Variablen Feiertage
     Public Ostermonat, Ostertag, Palmtag As Integer
-    Public Pfingstmonat, Pfingsttag As Integer, SecondaryDate, zweiStMonat As String
+    Public Pfingstmonat, Pfingsttag As Integer, zweiStTag, zweiStMonat As String
     Public Himmelfahrtstag As Integer, ersterMai As String
     Public Himmelfahrt As String
     Public OstSonnt As String
@@ -77,7 +77,7 @@ Module Module1
     Public Fehler As Boolean
     Public CurDatum As String
     Public klMonitor As String
-    Public row As String
+    Public Programmordner As String
     Public Jahr As Integer
     Public sender As Object
     Public Sub DatumSpeichern()
@@ -325,9 +325,9 @@ DatenbankPruefen:
             End If
         End If
     End Sub
-    Public Function IsInteger(ByVal row As String) As Boolean
+    Public Function IsInteger(ByVal Wert As String) As Boolean
         Try
-            Dim i As Integer = Integer.Parse(row)
+            Dim i As Integer = Integer.Parse(Wert)
             Return True
         Catch
             Return False
