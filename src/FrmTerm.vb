@@ -235,8 +235,7 @@ Public Class FrmTerm
         RTBQuickinfo.Visible = False
         Dim btn As Button = sender
         Dim Tag() As String = btn.Tag.ToString.Split("*")
-        Dim Text As String = Tag(3) & vbNewLine & Tag(4) & Environment.NewLine & Tag(5) & Environment.NewLine & Tag(6)
-        RTBQuickinfo.Text = Text
+        RTBQuickinfo.Text = Tag(3) & vbNewLine & Tag(4) & Environment.NewLine & Tag(5) & Environment.NewLine & Tag(6)
         ' The mouse position is in screen coordinates. Subtracting the form's position and 50
         ' places the box near and above the pointer.
         RTBQuickinfo.SetBounds(Control.MousePosition.X - Me.Left, Control.MousePosition.Y - Me.Top - 50, 150, 60)

@@ -353,7 +353,7 @@ DatenbankPruefen:
     Public Function Ostern() As String
         'Ostersonntag berechnen
         Dim C, K, M, D, N As Long
-        Dim untag, datum As String
+        Dim untag As String
         Jahr = aktJahr
         N = Jahr Mod 19 + 1
         C = Jahr \ 100 + 1
@@ -365,11 +365,9 @@ DatenbankPruefen:
         If D < 21 Then D = D + 30
         D = D + 7 - (K + D) Mod 7
         If D > 31 Then
-            datum = CStr(D - 31) & "4"
-            untag = datum
+            untag = CStr(D - 31) & "4"
         Else
-            datum = CStr(D) & "3"
-            untag = datum
+            untag = CStr(D) & "3"
         End If
         OstSonnt = untag
         Ostern = untag
